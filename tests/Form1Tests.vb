@@ -30,6 +30,13 @@ Public Class Form1Tests
         Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
+    'Embed Fonts and Detect Links are checked in the Full Options Profile alone
+    Private Shared Sub AssertShowsProfile(ByVal form As Form, ByVal full As Boolean, ByVal fileName As String)
+        Assert.Equal(full, Find(Of CheckBox)(form, "chkEmbedFonts").Checked)
+        Assert.Equal(full, Find(Of CheckBox)(form, "chkDetectLinks").Checked)
+        Assert.Equal(fileName, Find(Of TextBox)(form, "txtFilename").Text)
+    End Sub
+
     <Fact>
     Public Sub Start_ShowsTheSelectedProfilesStoredOptions()
         Dim form As Form1 = Start()
@@ -37,9 +44,7 @@ Public Class Form1Tests
         Assert.Equal(New Object() {"Small Size Profile", "Full Options Profile"}, profiles.Items.Cast(Of Object)().ToArray())
         Assert.Equal("Small Size Profile", profiles.SelectedItem)
         Assert.True(Find(Of CheckBox)(form, "chkCompress").Checked)
-        Assert.False(Find(Of CheckBox)(form, "chkEmbedFonts").Checked)
-        Assert.False(Find(Of CheckBox)(form, "chkDetectLinks").Checked)
-        Assert.Equal("PDF Converter small size.pdf", Find(Of TextBox)(form, "txtFilename").Text)
+        AssertShowsProfile(form, False, "PDF Converter small size.pdf")
         form.Close()
     End Sub
 
@@ -48,13 +53,9 @@ Public Class Form1Tests
         Dim form As Form1 = Start()
         Dim profiles As ComboBox = Find(Of ComboBox)(form, "cmbProfiles")
         profiles.SelectedItem = "Full Options Profile"
-        Assert.True(Find(Of CheckBox)(form, "chkEmbedFonts").Checked)
-        Assert.True(Find(Of CheckBox)(form, "chkDetectLinks").Checked)
-        Assert.Equal("[N] full", Find(Of TextBox)(form, "txtFilename").Text)
+        AssertShowsProfile(form, True, "[N] full")
         profiles.SelectedItem = "Small Size Profile"
-        Assert.False(Find(Of CheckBox)(form, "chkEmbedFonts").Checked)
-        Assert.False(Find(Of CheckBox)(form, "chkDetectLinks").Checked)
-        Assert.Equal("PDF Converter small size.pdf", Find(Of TextBox)(form, "txtFilename").Text)
+        AssertShowsProfile(form, False, "PDF Converter small size.pdf")
         form.Close()
     End Sub
 
