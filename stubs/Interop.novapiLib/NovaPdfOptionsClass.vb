@@ -53,9 +53,7 @@ Namespace Interop.novapiLib
             Dim store As XElement = XElement.Load(mStoreFile)
             mActiveProfile = store.@active
             For Each profile As XElement In store.<profile>
-                mProfiles.Add(profile.@name)
-                mVisibility(profile.@name) = CInt(profile.@visibility)
-                mOptions(profile.@name) = New Dictionary(Of Integer, String)
+                AddProfile2(profile.@name, CInt(profile.@visibility))
                 For Each opt As XElement In profile.<option>
                     mOptions(profile.@name)(CInt(opt.@id)) = opt.@value
                 Next
