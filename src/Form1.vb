@@ -88,10 +88,9 @@ Public Class Form1
 
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
-        ' The dialog result is not checked, so FileName is copied whichever button closed the
-        ' dialog.
+        ' FileName is copied only when the dialog is closed with OK, so Cancel keeps the file box.
         Dim myDialogResult As DialogResult = openFileDialog1.ShowDialog()
-        txtFileToConvert.Text = openFileDialog1.FileName
+        If myDialogResult = DialogResult.OK Then txtFileToConvert.Text = openFileDialog1.FileName
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -155,7 +154,9 @@ Public Class Form1
             'Update user interface
             UpdateDialogFromProfile()
         Catch ex As Exception
-
+            ' With no printer options or profiles there is nothing to convert with
+            MessageBox.Show("Error loading the printer's profiles:" & vbCrLf & ex.Message)
+            Me.Close()
         End Try
     End Sub
 
@@ -193,7 +194,9 @@ Public Class Form1
             mobjNovaOptios.EndUpdateProfiles
         Catch ex As System.Runtime.InteropServices.COMException
             ' When AddProfile2 raises NV_PROFILE_EXISTS, the option calls after it are skipped, so
-            ' an existing profile keeps its stored settings and no message is shown.
+            ' an existing profile keeps its stored settings and no message is shown. The update
+            ' begun above is still ended.
+            mobjNovaOptios.EndUpdateProfiles
             If ex.ErrorCode <> NovaErrors.NV_PROFILE_EXISTS Then
                 MessageBox.Show("Error creating Small Size Profile:" & vbCrLf & ex.Message)
             End If
@@ -232,6 +235,7 @@ Public Class Form1
 
             mobjNovaOptios.EndUpdateProfiles
         Catch ex As System.Runtime.InteropServices.COMException
+            mobjNovaOptios.EndUpdateProfiles
             If ex.ErrorCode <> NovaErrors.NV_PROFILE_EXISTS Then
                 MessageBox.Show("Error creating Full Options Profile:" & vbCrLf & ex.Message)
             End If

@@ -49,6 +49,25 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Start_ReportsAProfileStoreThatCannotBeWrittenAndCloses()
+        'A file stands where the profiles' folder would be made
+        File.WriteAllText(Path.Combine(mStore, "Interop.novapiLib"), "")
+        'Closes the error box once it is open
+        Dim reported As Boolean = False
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   reported = Application.OpenForms.Count > 1
+                                   Application.OpenForms(Application.OpenForms.Count - 1).Close()
+                               End Sub
+        timer.Start()
+        Dim form As Form1 = Start()
+        timer.Stop()
+        Assert.True(reported)
+        Assert.True(form.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub ChoosingAProfile_ReloadsTheControls()
         Dim form As Form1 = Start()
         Dim profiles As ComboBox = Find(Of ComboBox)(form, "cmbProfiles")
