@@ -16,7 +16,7 @@ Public Class Form1
     Private Const PROFILE_IS_PUBLIC = 0
 
 	'NovaPdf option global var
-	Dim mobjNovaOptios As NovaPdfOptionsClass
+	Dim mobjNovaOptions As NovaPdfOptionsClass
 
     Public Sub New()
         InitializeComponent()
@@ -47,12 +47,12 @@ Public Class Form1
         End If
 
         'Select selected profile for current operation
-        mobjNovaOptios.SetActiveProfile2(CStr(cmbProfiles.SelectedItem), PROFILE_IS_PUBLIC)
+        mobjNovaOptions.SetActiveProfile2(CStr(cmbProfiles.SelectedItem), PROFILE_IS_PUBLIC)
 
         ' make our printer default
-        mobjNovaOptios.SetDefaultPrinter
+        mobjNovaOptions.SetDefaultPrinter
 
-        mobjNovaOptios.LicenseShellExecuteFile(txtFileToConvert.Text)
+        mobjNovaOptions.LicenseShellExecuteFile(txtFileToConvert.Text)
 
         Dim myProcess As New Process()
         Dim started As Boolean = False
@@ -83,7 +83,7 @@ Public Class Form1
         myProcess.Close()
 
         ' restore default printer
-        mobjNovaOptios.RestoreDefaultPrinter
+        mobjNovaOptions.RestoreDefaultPrinter
     End Sub
 
 
@@ -95,8 +95,8 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-			mobjNovaOptios = New NovaPdfOptionsClass
-            mobjNovaOptios.Initialize(PRINTER_NAME, "", "", "")
+			mobjNovaOptions = New NovaPdfOptionsClass
+            mobjNovaOptions.Initialize(PRINTER_NAME, "", "", "")
             cmbProfiles.Items.Clear()
 
             'Add Small Size profile and full options profiles
@@ -110,9 +110,9 @@ Public Class Form1
             Dim activeProfileVis as Int32
 
             'Get first ever defined profile
-            mobjNovaOptios.GetFirstProfile2(profileName, optionValue)
+            mobjNovaOptions.GetFirstProfile2(profileName, optionValue)
             'Get active profile name
-            mobjNovaOptios.GetActiveProfile2(activeProfile, activeProfileVis)
+            mobjNovaOptions.GetActiveProfile2(activeProfile, activeProfileVis)
 
             'Add first ever defined profile to combobox
             cmbProfiles.Items.Add(profileName)
@@ -131,7 +131,7 @@ Public Class Form1
             Try
                 'Get the other profiles
                 While (1)
-                    mobjNovaOptios.GetNextProfile2(profileName, optionValue)
+                    mobjNovaOptions.GetNextProfile2(profileName, optionValue)
 
                     Dim retItem As Integer = cmbProfiles.Items.Add(profileName)
 
@@ -163,40 +163,40 @@ Public Class Form1
     Private Sub AddSmallProfile()
         'Define small size profile
         Try
-            mobjNovaOptios.StartUpdateProfiles
+            mobjNovaOptions.StartUpdateProfiles
 
             'Add small size profile
-            mobjNovaOptios.AddProfile2(SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.AddProfile2(SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
 
             'Do not ask for the file name before starting the printouts
-            mobjNovaOptios.SetOptionLong2 (NovaOptions.NOVAPDF_SAVE_PROMPT, 0, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2 (NovaOptions.NOVAPDF_SAVE_PROMPT, 0, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
 
             'Setting the default save folder to c:\
-            mobjNovaOptios.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FOLDER, "c:\", SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FOLDER, "c:\", SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
 
             'Set default file name
-            mobjNovaOptios.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, "PDF Converter small size.pdf", SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, "PDF Converter small size.pdf", SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
 
             'Set name conflict strategy
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_SAVE_CONFLICT_STRATEGY, NovaOptions.FILE_CONFLICT_STRATEGY_AUTONUMBER_NEW, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_SAVE_CONFLICT_STRATEGY, NovaOptions.FILE_CONFLICT_STRATEGY_AUTONUMBER_NEW, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
 
             'Set small size profile optimisations
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE, 0, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_USE_IMAGE_COMPRESSION, 1, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_METHOD, NovaOptions.COMPRESS_METHOD_JPEG, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE, 0, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_USE_IMAGE_COMPRESSION, 1, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_METHOD, NovaOptions.COMPRESS_METHOD_JPEG, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
             ' Compared with the Full Options Profile, this profile uses image level 75 instead of
             ' 100 and text level 9 instead of 6, with no font embedding and no link analysis.
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_LEVEL, 75, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, 1, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_TEXT_COMPRESSION_LEVEL, 9, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS, 0, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_LEVEL, 75, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, 1, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_TEXT_COMPRESSION_LEVEL, 9, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS, 0, SMALL_SIZE_PROFILE, PROFILE_IS_PUBLIC)
 
-            mobjNovaOptios.EndUpdateProfiles
+            mobjNovaOptions.EndUpdateProfiles
         Catch ex As System.Runtime.InteropServices.COMException
             ' When AddProfile2 raises NV_PROFILE_EXISTS, the option calls after it are skipped, so
             ' an existing profile keeps its stored settings and no message is shown. The update
             ' begun above is still ended.
-            mobjNovaOptios.EndUpdateProfiles
+            mobjNovaOptions.EndUpdateProfiles
             If ex.ErrorCode <> NovaErrors.NV_PROFILE_EXISTS Then
                 MessageBox.Show("Error creating Small Size Profile:" & vbCrLf & ex.Message)
             End If
@@ -207,35 +207,35 @@ Public Class Form1
 
         'Define full options profile
         Try
-            mobjNovaOptios.StartUpdateProfiles
+            mobjNovaOptions.StartUpdateProfiles
 
             'Add full option profile
-            mobjNovaOptios.AddProfile2(FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.AddProfile2(FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
 
             'Do not ask for the file name before starting the printouts
-            mobjNovaOptios.SetOptionLong2 (NovaOptions.NOVAPDF_SAVE_PROMPT, 0, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2 (NovaOptions.NOVAPDF_SAVE_PROMPT, 0, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
 
             'Setting the default save folder to c:\
-            mobjNovaOptios.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FOLDER, "c:\", FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FOLDER, "c:\", FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
 
             'Set default file name
-            mobjNovaOptios.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, "[N] full", FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, "[N] full", FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
 
             'Set name conflict strategy
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_SAVE_CONFLICT_STRATEGY, NovaOptions.FILE_CONFLICT_STRATEGY_AUTONUMBER_NEW, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_SAVE_CONFLICT_STRATEGY, NovaOptions.FILE_CONFLICT_STRATEGY_AUTONUMBER_NEW, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
 
             'Set full options profile
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_USE_IMAGE_COMPRESSION, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_METHOD, NovaOptions.COMPRESS_METHOD_JPEG, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_LEVEL, 100, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_TEXT_COMPRESSION_LEVEL, 6, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_USE_IMAGE_COMPRESSION, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_METHOD, NovaOptions.COMPRESS_METHOD_JPEG, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_IMAGE_COMPRESSION_LEVEL, 100, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_TEXT_COMPRESSION_LEVEL, 6, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS, 1, FULL_OPT_PROFILE, PROFILE_IS_PUBLIC)
 
-            mobjNovaOptios.EndUpdateProfiles
+            mobjNovaOptions.EndUpdateProfiles
         Catch ex As System.Runtime.InteropServices.COMException
-            mobjNovaOptios.EndUpdateProfiles
+            mobjNovaOptions.EndUpdateProfiles
             If ex.ErrorCode <> NovaErrors.NV_PROFILE_EXISTS Then
                 MessageBox.Show("Error creating Full Options Profile:" & vbCrLf & ex.Message)
             End If
@@ -253,34 +253,34 @@ Public Class Form1
         'Update user interface to reflect the selected profile
         Try
             'Starts profiles update
-            mobjNovaOptios.StartUpdateProfiles
+            mobjNovaOptions.StartUpdateProfiles
 
             'Take the profile options and update the UI
             profileName = CStr(cmbProfiles.SelectedItem)
 
-            mobjNovaOptios.GetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, optionValue, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.GetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, optionValue, profileName, PROFILE_IS_PUBLIC)
             ' Only a stored value of 1 checks the box. Any other value leaves it unchecked.
             chkCompress.CheckState = IIf(optionValue = 1, CheckState.Checked, CheckState.Unchecked)
 
-            mobjNovaOptios.GetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE, optionValue, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.GetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE, optionValue, profileName, PROFILE_IS_PUBLIC)
             chkDetectLinks.CheckState = IIf(optionValue = 1, CheckState.Checked, CheckState.Unchecked)
 
-            mobjNovaOptios.GetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS, optionValue, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.GetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS, optionValue, profileName, PROFILE_IS_PUBLIC)
             chkEmbedFonts.CheckState = IIf(optionValue = 1, CheckState.Checked, CheckState.Unchecked)
 
-            mobjNovaOptios.GetOptionLong2(NovaOptions.NOVAPDF_ACTION_OPEN_DOCUMENT, optionValue, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.GetOptionLong2(NovaOptions.NOVAPDF_ACTION_OPEN_DOCUMENT, optionValue, profileName, PROFILE_IS_PUBLIC)
             chkOpenViewer.CheckState = IIf(optionValue = 1, CheckState.Checked, CheckState.Unchecked)
 
-            mobjNovaOptios.GetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, strValue, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.GetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, strValue, profileName, PROFILE_IS_PUBLIC)
             txtFilename.Text = strValue
 
-            mobjNovaOptios.GetOptionString2(NovaOptions.NOVAPDF_INFO_SUBJECT, strValue, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.GetOptionString2(NovaOptions.NOVAPDF_INFO_SUBJECT, strValue, profileName, PROFILE_IS_PUBLIC)
             txtSubject.Text = strValue
-            mobjNovaOptios.GetOptionString2(NovaOptions.NOVAPDF_INFO_TITLE, strValue, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.GetOptionString2(NovaOptions.NOVAPDF_INFO_TITLE, strValue, profileName, PROFILE_IS_PUBLIC)
             txtTitle.Text = strValue
 
             'Ends profiles update and commit changes
-            mobjNovaOptios.EndUpdateProfiles
+            mobjNovaOptions.EndUpdateProfiles
         Catch ex As Exception
             MessageBox.Show("Error retrieving profile """ + profileName + """ options:" & vbCrLf & ex.Message)
         End Try
@@ -293,22 +293,22 @@ Public Class Form1
         Try
             ' A checked box writes 1, and Unchecked or Indeterminate writes 0. This is the reverse
             ' of the mapping in UpdateDialogFromProfile.
-            mobjNovaOptios.StartUpdateProfiles
+            mobjNovaOptions.StartUpdateProfiles
 
             'Set selected profile options to the value of the corresponding options in user interface
 
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, IIf(chkCompress.CheckState = CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE,          IIf(chkDetectLinks.CheckState = CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS,      IIf(chkEmbedFonts.CheckState =  CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionLong2(NovaOptions.NOVAPDF_ACTION_OPEN_DOCUMENT, IIf(chkOpenViewer.CheckState =  CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_USE_TEXT_COMPRESSION, IIf(chkCompress.CheckState = CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_URL_ANALIZE,          IIf(chkDetectLinks.CheckState = CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_EMBED_ALL_FONTS,      IIf(chkEmbedFonts.CheckState =  CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionLong2(NovaOptions.NOVAPDF_ACTION_OPEN_DOCUMENT, IIf(chkOpenViewer.CheckState =  CheckState.Checked, 1, 0), profileName, PROFILE_IS_PUBLIC)
 
-            mobjNovaOptios.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, txtFilename.Text, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionString2(NovaOptions.NOVAPDF_SAVE_FILE, txtFilename.Text, profileName, PROFILE_IS_PUBLIC)
 
-            mobjNovaOptios.SetOptionString2(NovaOptions.NOVAPDF_INFO_SUBJECT, txtSubject.Text, profileName, PROFILE_IS_PUBLIC)
-            mobjNovaOptios.SetOptionString2(NovaOptions.NOVAPDF_INFO_TITLE, txtTitle.Text, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionString2(NovaOptions.NOVAPDF_INFO_SUBJECT, txtSubject.Text, profileName, PROFILE_IS_PUBLIC)
+            mobjNovaOptions.SetOptionString2(NovaOptions.NOVAPDF_INFO_TITLE, txtTitle.Text, profileName, PROFILE_IS_PUBLIC)
 
             'Ends profiles update and commit changes
-            mobjNovaOptios.EndUpdateProfiles
+            mobjNovaOptions.EndUpdateProfiles
         Catch ex As Exception
             MessageBox.Show("Error saving profile """ + profileName + """ options:" & vbCrLf & ex.Message)
         End Try
