@@ -89,8 +89,7 @@ Public Class Form1
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         ' FileName is copied only when the dialog is closed with OK, so Cancel keeps the file box.
-        Dim myDialogResult As DialogResult = openFileDialog1.ShowDialog()
-        If myDialogResult = DialogResult.OK Then txtFileToConvert.Text = openFileDialog1.FileName
+        If openFileDialog1.ShowDialog() = DialogResult.OK Then txtFileToConvert.Text = openFileDialog1.FileName
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -133,7 +132,7 @@ Public Class Form1
                 While (1)
                     mobjNovaOptions.GetNextProfile2(profileName, optionValue)
 
-                    Dim retItem As Integer = cmbProfiles.Items.Add(profileName)
+                    cmbProfiles.Items.Add(profileName)
 
                     'If the active profile is not the first created
                     'then it becomes selected at startup
