@@ -129,7 +129,7 @@ Public Class Form1
             ' error is rethrown to the outer Try.
             Try
                 'Get the other profiles
-                While (1)
+                While True
                     mobjNovaOptions.GetNextProfile2(profileName, optionValue)
 
                     cmbProfiles.Items.Add(profileName)
