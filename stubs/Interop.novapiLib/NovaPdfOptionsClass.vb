@@ -125,8 +125,7 @@ Namespace Interop.novapiLib
         End Sub
 
         Public Sub GetOptionString2(ByVal optionId As NovaOptions, ByRef value As String, ByVal profileName As String, ByVal visibility As Integer)
-            value = ""
-            ProfileOptions(profileName).TryGetValue(optionId, value)
+            If Not ProfileOptions(profileName).TryGetValue(optionId, value) Then value = ""
         End Sub
 
         Public Sub SetDefaultPrinter()
